@@ -1,0 +1,415 @@
+Option Explicit On
+
+Imports Microsoft.DirectX
+Imports Microsoft.DirectX.Direct3D
+
+Public Class frmDX
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+
+    End Sub
+
+    Dim gD3DDevice9 As Device = Nothing
+    Dim gD3DXFont As Font
+    Dim gD3DXFontSpeed As Direct3D.Font
+    Dim gD3DXFontGear As Direct3D.Font
+    Dim gSprite As Sprite
+    Dim gSpriteTex As Sprite
+
+    ''' <summary>
+    ''' Atan(1) is a quarter of pi, so this gives pi.
+    ''' </summary>
+    Dim PI As Single = System.Math.Atan(1.0) * 4.0
+    Dim SpriteSize As SizeF
+    Dim PointCenter As PointF
+    Dim PointPos As PointF
+
+    Dim TexRPM As Texture
+    Dim TexNeedle As Texture
+    Dim TexBack As Texture
+    Dim TexBackround As Texture
+    Dim TextRect As Rectangle
+    Dim GrafikRect As Rectangle
+    Dim sngRotation As Double
+
+    Private path As String
+    Private fs As Byte()
+    Private Anzahl As Integer
+    Private myPoints() As Point
+    Private posX As Integer = 300
+    Private posY As Integer = 300
+    Private myGraphics As Graphics
+
+    Private Sub frmDX_FormClosing( _
+    ByVal sender As Object, _
+    ByVal e As System.Windows.Forms.FormClosingEventArgs _
+    ) Handles Me.FormClosing
+        ' The tool form's DirectX buttons are enabled again whenever this form closes.
+        frmTool.cmdDXFull.Enabled = True
+        frmTool.cmdDXWindow.Enabled = True
+    End Sub
+
+    ' ################################################ Begin Rendering Loop ####################################
+    '
+    '   PURPOSE:    Initialization DirectX Device and Start Rendering Loop
+    '
+
+    Private Sub frmMain_Load( _
+    ByVal sender As Object, _
+    ByVal e As System.EventArgs _
+    ) _
+    Handles MyBase.Load
+
+        Dim ex As Exception
+        'Try to show window form before loading DirectX
+        Try
+            Me.Show()
+
+            'Make sure that the form gets drawn
+            Application.DoEvents()
+
+            'Initialize DirectX 9.0 Objects and Device
+            If Not InitializationDX() Then
+                MessageBox.Show("Failed to create Device. END.")
+                Me.Close()
+            End If
+
+            'Create a font
+            If Not CreateDXFont() Then
+                MessageBox.Show("Failed to create Font Object. END.")
+                Me.Close()
+            End If
+
+            'create a running flag for the rendering loop
+            bolRunning = True
+
+
+            'Rendering Loop
+            Do
+                ' Render a Frame
+                Render()
+                'Loop till exit is pressed
+                Application.DoEvents()
+            Loop Until Not bolRunning
+
+            'Shutdown DirectX 9.0
+            TerminateDX()
+            'FINE end the app
+            Me.Close()
+            'frmMain object automaticly destroyed when this exits
+
+        Catch ex
+            Me.Close()
+        End Try
+
+    End Sub
+
+
+    ' ################################################ End Rendering Loop ######################################
+
+    ' ################################################ Begin InitializationDX ##################################
+    '
+    '   PURPOSE:    This is where we define and create the Device.
+    '               This sub only gets called once when we first start
+    '               the application.
+
+    Private Function InitializationDX() As Boolean
+
+        'PresentParameters cotain variables to specify how the device should work
+        'They are all pretty much self-explanitory. If you are not familier with here
+        'these, then look them up in the DirectX 9.0 reference.
+
+        Dim PP As PresentParameters = New PresentParameters()
+        Dim ex As Exception
+
+        Try
+            PP.Windowed = Windowed
+            PP.SwapEffect = SwapEffect.Flip
+
+            ' This is a 16-bit back buffer at 1024x768.
+            PP.BackBufferFormat = Format.R5G6B5
+
+            'VERY IMPORTANT: if you want full screen mode, you need to
+            'specify your resolution or it will not work.
+
+            PP.BackBufferWidth = 1024
+            PP.BackBufferHeight = 768
+
+            'Create the device.  I chose a Hardware T&L device using a pure software
+            'vertex processing device.
+
+            gD3DDevice9 = New Device(0, DeviceType.Hardware, Me.Handle, CreateFlags.SoftwareVertexProcessing, PP)
+            gSprite = New Sprite(gD3DDevice9)
+            gSpriteTex = New Sprite(gD3DDevice9)
+            'Device is up and running
+            Return True 'Everything is ok
+        Catch ex
+            ' The caller reports a False result in a message box.
+            Return False
+        End Try
+
+    End Function
+
+    ' ################################################ End InitializationDX ####################################
+
+    ' ################################################ Begin DrawText ##########################################
+    '
+    '   PURPOSE:    This sub will render our text to the screen.
+    '               It gets called once every frame.
+
+    Private Sub Render()
+
+        Try
+            'Load Texture
+            Try
+                ' The color key makes opaque black texels transparent, so the black around the
+                ' gauge art is not drawn.
+                TexNeedle = TextureLoader.FromFile(gD3DDevice9, Application.StartupPath & "\Grafik\zeiger.dds", 252, 251, 0, Usage.None, Format.A8B8G8R8, Pool.Managed, Filter.None, Filter.None, &HFF000000)
+                TexRPM = TextureLoader.FromFile(gD3DDevice9, Application.StartupPath & "\Grafik\gauges_rpm.dds", 252, 251, 0, Usage.None, Format.A8B8G8R8, Pool.Managed, Filter.None, Filter.None, &HFF000000)
+                TexBack = TextureLoader.FromFile(gD3DDevice9, Application.StartupPath & "\Grafik\gridbackround.JPG", 340, 17, 0, Usage.None, Format.A8B8G8R8, Pool.Managed, Filter.None, Filter.None, &HFF000000)
+            Catch ex As Exception
+                MessageBox.Show("Failed to load textures")
+                Exit Sub
+            End Try
+
+            ' The track file is read and drawn on every frame, before the device check.
+            StreckeEinlesen()
+            StreckeZeichnen()
+
+            'Make sure we have a valid Device
+            If gD3DDevice9 Is Nothing Then Exit Sub
+
+            'Clear the BackBuffer to Black
+            gD3DDevice9.Clear(ClearFlags.Target, Color.Black, 0.0F, 0)
+
+            'Begin the scene
+            gD3DDevice9.BeginScene()
+
+            'SPRITE
+            Application.DoEvents()
+
+            ' The RPM gauge uses its own sprite batch, and it is closed before the next batch
+            ' begins.
+            gSprite.Begin(SpriteFlags.AlphaBlend)
+
+            If Not drawRPM() Then
+                MessageBox.Show("Failed to draw RPM")
+            End If
+            ' show rpm
+            gSprite.End()
+            Application.DoEvents()
+
+            ' Show Grid
+
+            gSpriteTex.Begin(SpriteFlags.AlphaBlend)
+            ' The grid and the gaps are drawn only in race mode, while split and lap times are
+            ' drawn in every mode.
+            If FahrModus = "Race" Then
+                If Not drawGrid() Then
+                    MessageBox.Show("Failed to draw GRID")
+                End If
+            End If
+            Application.DoEvents()
+            ' Show LAPS
+
+            If Not drawSplitLap() Then
+                MessageBox.Show("Failed to draw Split- and Laptimes")
+            End If
+            Application.DoEvents()
+
+            ' Show GAP
+
+            If FahrModus = "Race" Then
+                If Not drawGAP() Then
+                    MessageBox.Show("Failed to draw GAP")
+                End If
+            End If
+            Application.DoEvents()
+
+
+            'TEXTURE ender
+            If Not drawOUTGAUGE() Then
+                MessageBox.Show("Failed to draw OUTGAUGE")
+            End If
+            Application.DoEvents()
+            ' Both sprite batches must end before EndScene and Present.
+            gSpriteTex.End()
+
+
+            'End the scene
+            gD3DDevice9.EndScene()
+            'Update the screen
+            gD3DDevice9.Present()
+        Catch ex As Exception
+            ' Any exception in a frame stops the rendering loop, which shuts DirectX down and
+            ' closes the form.
+            bolRunning = False
+        End Try
+
+    End Sub
+
+    ' ################################################ End DrawText ###########################################
+
+    ' ################################################ Begin TerminateDX ######################################
+    '
+    '   PURPOSE:    This sub will end and release anything DirectX related.
+
+    Private Sub TerminateDX()
+
+        'Release the device object
+        gD3DDevice9.Dispose()
+
+    End Sub
+
+    ' ################################################ End TerminateDX #########################################
+
+    '' Key Codes over here!
+    Private Sub frmDX_KeyPress( _
+    ByVal sender As Object, _
+    ByVal e As System.Windows.Forms.KeyPressEventArgs _
+    ) Handles MyBase.KeyPress
+
+        ' Escape clears the running flag, so the loop in Load ends and TerminateDX runs before the
+        ' form closes.
+        If Asc(e.KeyChar) = 27 Then
+            bolRunning = False
+        End If
+
+        Select Case e.KeyChar
+            Case "d"c
+                ' The hidden text boxes hold the map offset, and AutoEinzeichnen reads it back
+                ' from them.
+                txtPosX.Text = CStr(CDbl(txtPosX.Text) + 5)
+            Case "a"c
+                txtPosX.Text = CStr(CDbl(txtPosX.Text) - 5)
+            Case "w"c
+                txtPosY.Text = CStr(CDbl(txtPosY.Text) - 5)
+            Case "s"c
+                txtPosY.Text = CStr(CDbl(txtPosY.Text) + 5)
+        End Select
+
+    End Sub
+
+    Private Function DegToRad(ByVal Degrees As Double) As Single
+
+        ' For example, 90 degrees gives PI / 2, about 1.5708.
+        DegToRad = (Degrees / 180.0F) * PI
+
+    End Function
+
+    Private Function CreateDXFont() As Boolean
+        Dim ex As Exception
+        Try
+
+            'create a font from standard GDI+ font
+
+            Dim f As Drawing.Font = New Drawing.Font("Arial", 12, FontStyle.Regular, GraphicsUnit.Pixel)
+            Dim f2 As Drawing.Font = New Drawing.Font("Arial", 12, FontStyle.Regular, GraphicsUnit.Pixel)
+            Dim f3 As Drawing.Font = New Drawing.Font("Arial", 32, FontStyle.Bold, GraphicsUnit.Pixel)
+            gD3DXFont = New Font(gD3DDevice9, f)
+            gD3DXFontSpeed = New Font(gD3DDevice9, f2)
+            gD3DXFontGear = New Font(gD3DDevice9, f3)
+
+            'We won't be needing the GDI font anymore, so let's get rid of it
+            f.Dispose()
+
+            'Font creatd succesfully
+            Return True
+
+        Catch ex
+            Return False
+        End Try
+
+    End Function
+
+    Public Sub StreckeEinlesen()
+        ' The path file is Karten\<RaceLocation>.pth under the startup folder.
+        path = Application.StartupPath & "\Karten\" & RaceLocation & ".pth"
+        fs = System.IO.File.ReadAllBytes(path)
+        ' The path file is a 16-byte header followed by 40-byte node records, so a 4016-byte file
+        ' gives (4016 - 16) / 40 = 100 nodes.
+        Anzahl = (CInt((fs.Length - 16) / 40))
+        ReDim TrackNodes(Anzahl - 1)
+        ReDim myPoints(Anzahl - 1)
+
+        Dim header(15) As Byte
+        Dim i As Integer
+        For i = 0 To 15
+            header(i) = fs(i)
+        Next i
+        For i = 0 To Anzahl - 1
+            Dim bSize As Integer = 40
+            Dim ptr As IntPtr
+            ptr = System.Runtime.InteropServices.Marshal.AllocHGlobal(bSize)
+            ' Record i starts at byte 16 + i * 40, so node 2 is read from bytes 96 to 135.
+            System.Runtime.InteropServices.Marshal.Copy(fs, 16 + (i * 40), ptr, bSize)
+            ' The element type of TrackNodes must have a 40-byte layout that matches the record,
+            ' field for field.
+            TrackNodes(i) = System.Runtime.InteropServices.Marshal.PtrToStructure(ptr, TrackNodes(i).GetType())
+            ' The buffer is freed on every pass, so each node allocates and releases its own 40
+            ' bytes.
+            System.Runtime.InteropServices.Marshal.FreeHGlobal(ptr)
+        Next i
+
+    End Sub
+
+    ' Sub AutoEinzeichnen
+    Public Sub AutoEinzeichnen()
+        Dim myFont As New Drawing.Font("Arial", 8)
+        Dim myBrush As New SolidBrush(Color.White)
+        Dim drawPoint As PointF = New PointF
+
+        myGraphics = Graphics.FromHwnd(boxTrack.Handle)
+        ' The hidden position boxes (300 at start) set the map origin inside boxTrack, and the
+        ' keys move it in 5-pixel steps.
+        myGraphics.TranslateTransform(CSng(txtPosX.Text), CSng(txtPosY.Text))
+        myGraphics.RotateTransform(0)
+        Try
+            Application.DoEvents()
+            Dim i As Integer
+
+            ' Drivers run along the second dimension of DriverList. Row 0 holds the ID, and rows 7
+            ' and 8 hold the raw coordinates.
+            For i = 0 To UBound(DriverList, 2)
+
+                Dim Driver As String = DriverName(DriverList(0, i))
+                Dim rawX As Single = CSng(DriverList(7, i))
+                Dim rawY As Single = CSng(DriverList(8, i))
+
+                ' Map x is mirrored and both axes are divided by the zoom, so rawX = 500000 at
+                ' zoom 250000 gives px = -2.
+                Dim px As Single = rawX / CDbl(txtZoom.Text) * -1
+                Dim py As Single = rawY / CDbl(txtZoom.Text)
+                ' The current player is drawn in blue and every other driver in red.
+                If DriverList(0, i) = AktPlayerID Then
+
+                    ' A pie with a 360-degree sweep is a full 10-pixel circle whose top-left
+                    ' corner is at px, py.
+                    myGraphics.DrawPie(Pens.Blue, px, py, 10, 10, 0, 360)
+                Else
+                    myGraphics.DrawPie(Pens.Red, px, py, 10, 10, 0, 360)
+                End If
+                drawPoint = New PointF(px, py)
+                myGraphics.DrawString(Driver, myFont, myBrush, drawPoint)
+            Next i
+
+        Catch
+        End Try
+
+    End Sub
+
+    Private Sub boxTrack_MouseWheel( _
+    ByVal sender As Object, _
+    ByVal e As System.Windows.Forms.MouseEventArgs _
+    ) Handles MyBase.MouseWheel
+        ' Despite its name, this handles the form's wheel event. A notch with Delta 120 takes
+        ' 12000 off the divisor, so turning the wheel forward enlarges the map.
+        txtZoom.Text = CStr(CDbl(txtZoom.Text) - (100 * e.Delta))
+    End Sub
+End Class
