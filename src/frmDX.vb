@@ -45,14 +45,18 @@ Public Class frmDX
     Private posX As Integer = 300
     Private posY As Integer = 300
     Private myGraphics As Graphics
+    Dim bolRunning As Boolean
+    ''' <summary>
+    ''' This view is the full-screen one.
+    ''' </summary>
+    Dim Windowed As Boolean = False
 
     Private Sub frmDX_FormClosing( _
     ByVal sender As Object, _
     ByVal e As System.Windows.Forms.FormClosingEventArgs _
     ) Handles Me.FormClosing
-        ' The tool form's DirectX buttons are enabled again whenever this form closes.
-        frmTool.cmdDXFull.Enabled = True
-        frmTool.cmdDXWindow.Enabled = True
+        ' The tool form's DirectX button is enabled again whenever this form closes.
+        frmTool.cmdRangliste.Enabled = True
     End Sub
 
     ' ################################################ Begin Rendering Loop ####################################
@@ -64,7 +68,7 @@ Public Class frmDX
     ByVal sender As Object, _
     ByVal e As System.EventArgs _
     ) _
-    Handles MyBase.Load
+    Handles MyBase.Shown
 
         Dim ex As Exception
         'Try to show window form before loading DirectX
@@ -256,6 +260,99 @@ Public Class frmDX
 
     ' ################################################ End DrawText ###########################################
 
+    ' Each draw function draws its part of the frame and returns False when that fails.
+
+    Private Function drawRPM() As Boolean
+        Try
+            DrawGauge(gSprite, TexRPM, TexNeedle, gD3DXFontSpeed, gD3DXFontGear, New PointF(10, 450))
+            Return True
+        Catch
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The drivers of DriverList ordered by position (row 3), each row on the grid background, right
+    ''' of the track.
+    ''' </summary>
+    Private Function drawGrid() As Boolean
+        Try
+            Dim i As Integer
+            Dim Row As Integer = 0
+            Dim Positions(UBound(DriverList, 2)) As String
+            Dim Order(UBound(DriverList, 2)) As Integer
+            For i = 0 To UBound(DriverList, 2)
+                Positions(i) = DriverList(3, i)
+                Order(i) = i
+            Next i
+            Array.Sort(Positions, Order)
+            GrafikRect = New Rectangle(0, 0, 340, 17)
+            SpriteSize = New SizeF(340, 17)
+            PointCenter = New PointF(0, 0)
+            For Each i In Order
+                If DriverList(0, i) <> "" Then
+                    PointPos = New PointF(boxTrack.Right + 10, 10 + Row * 20)
+                    gSpriteTex.Draw2D(TexBack, GrafikRect, SpriteSize, PointCenter, 0, PointPos, Color.White)
+                    TextRect = New Rectangle(boxTrack.Right + 15, 12 + Row * 20, 330, 17)
+                    gD3DXFont.DrawText(gSpriteTex, DriverList(3, i) & "  " & DriverList(1, i) & "  " & DriverList(6, i), TextRect, DrawTextFormat.Left, Color.White)
+                    Row += 1
+                End If
+            Next i
+            Return True
+        Catch
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The best split and lap times that have been set, with their drivers.
+    ''' </summary>
+    Private Function drawSplitLap() As Boolean
+        Try
+            Dim Names() As String = {"Split 1", "Split 2", "Split 3", "Lap"}
+            Dim Times() As Integer = {BestSplit1, BestSplit2, BestSplit3, BestLap}
+            Dim Drivers() As String = {BestSplit1Driver, BestSplit2Driver, BestSplit3Driver, BestLapDriver}
+            Dim i As Integer
+            For i = 0 To 3
+                If Times(i) < 100000000 Then
+                    drawLine("Best " & Names(i) & ":  " & Time(Times(i)) & "  " & Drivers(i), 420 + i * 20)
+                End If
+            Next i
+            Return True
+        Catch
+            Return False
+        End Try
+    End Function
+
+    Private Function drawGAP() As Boolean
+        Try
+            drawLine("Front:  " & FrontDriverName & "  " & FrontGap, 520)
+            drawLine("Behind:  " & BehindDriverName & "  " & BehindGap, 540)
+            Return True
+        Catch
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' One line of text in the middle column, below the track.
+    ''' </summary>
+    Private Sub drawLine(ByVal Text As String, ByVal Y As Integer)
+        TextRect = New Rectangle(300, Y, 360, 17)
+        gD3DXFont.DrawText(gSpriteTex, Text, TextRect, DrawTextFormat.Left, Color.White)
+    End Sub
+
+    Private Function drawOUTGAUGE() As Boolean
+        Try
+            drawLine("Speed:  " & Speed & " km/h", 580)
+            drawLine("Gear:  " & Gear, 600)
+            drawLine("Fuel:  " & fuel, 620)
+            Return True
+        Catch
+            Return False
+        End Try
+    End Function
+
     ' ################################################ Begin TerminateDX ######################################
     '
     '   PURPOSE:    This sub will end and release anything DirectX related.
@@ -357,6 +454,14 @@ Public Class frmDX
             System.Runtime.InteropServices.Marshal.FreeHGlobal(ptr)
         Next i
 
+    End Sub
+
+    ''' <summary>
+    ''' The track outline with the same origin, zoom and mirroring as AutoEinzeichnen, then the cars.
+    ''' </summary>
+    Public Sub StreckeZeichnen()
+        TrackOutline(boxTrack, myPoints, txtPosX.Text, txtPosY.Text, txtZoom.Text, -1)
+        AutoEinzeichnen()
     End Sub
 
     ' Sub AutoEinzeichnen

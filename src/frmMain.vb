@@ -86,6 +86,10 @@ Public Class frmMain
         End Try
     End Function
 
+    Private Sub Render()
+        RenderGauge(gD3DDevice9, gSprite, gD3DXFontSpeed, gD3DXFontGear)
+    End Sub
+
     Private Sub TerminateDX()
         ' 3D Device freigeben
         gD3DDevice9.Dispose()

@@ -82,6 +82,10 @@ Public Class frmRPM
     End Function
 
 
+    Private Sub Render3D()
+        RenderGauge(gD3DDevice9, gSprite, gD3DXFontSpeed, gD3DXFontGear)
+    End Sub
+
     Private Sub TerminateDX()
         ' Systemobjekte wieder freigeben
         gSprite.Dispose()

@@ -216,6 +216,7 @@ Partial Class frmTool
         '
         'Timer1
         '
+        Me.Timer1.Enabled = True
         Me.Timer1.Interval = 50
         '
         'frmTool

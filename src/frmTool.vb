@@ -10,6 +10,8 @@ Public Class frmTool
             StateRequest()
             FahrerAbfragen()
             DashStart()
+            modListen.IP = IP
+            modListen.port = Port
             trdListenerUDP.Start()
             ' Only these two buttons are revealed here; the other view buttons stay hidden as set
             ' in the designer.
@@ -100,6 +102,7 @@ Public Class frmTool
         End Try
     End Sub
     Private Sub cmdRangliste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdRangliste.Click
-        frmMain.Show()
+        cmdRangliste.Enabled = False
+        frmDX.Show()
     End Sub
 End Class

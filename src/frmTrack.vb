@@ -46,9 +46,9 @@ Public Class frmTrack
         Dim block(15) As Byte
         Dim sizeRead As Integer
 
-        ' The file name is RaceLocation plus ".pth"; if that file does not exist, ReadAllBytes
-        ' throws.
-        path = "G:\TCP Konsole\Karten\smx\" & RaceLocation & ".pth"
+        ' The file is Karten\<RaceLocation>.pth under the startup folder; if that file does not
+        ' exist, ReadAllBytes throws.
+        path = Application.StartupPath & "\Karten\" & RaceLocation & ".pth"
 
 
         fs = IO.File.ReadAllBytes(path)
@@ -79,11 +79,18 @@ Public Class frmTrack
 
 
     End Sub
+    ''' <summary>
+    ''' Clears Box1 and draws the track outline with the origin, zoom and mirroring that
+    ''' AutoEinzeichnen uses, so that the cars sit on the track.
+    ''' </summary>
+    Sub StreckeZeichnen()
+        TrackOutline(Box1, myPoints, txtPosX.Text, txtPosY.Text, txtZoom.Text, 1)
+    End Sub
     Public Sub AutoEinzeichnen()
         Dim bb As Graphics
         Dim posX As String
         Dim posY As Single
-        Dim Font As New Font("Arial", 8)
+        Dim Font As New Drawing.Font("Arial", 8)
         Dim Brush As New SolidBrush(Color.Black)
         Dim PointFondr As New PointF
 

@@ -1,4 +1,4 @@
-Module modFunction
+Partial Module modFunction
     ''' <summary>
     ''' Both listener threads are created when the module is first used but are not started here. A
     ''' Thread object can be started only once.
@@ -151,6 +151,25 @@ Module modFunction
         intLen = InStr(1, strStr, Chr(0))
         Clean = strStr
     End Function
+
+    ''' <summary>
+    ''' Clears the box and draws the outline of TrackNodes into it from the origin PosX, PosY: each
+    ''' node centre divided by Zoom, X times Mirror and Y times -Mirror. Points takes the nodes' points.
+    ''' </summary>
+    Public Sub TrackOutline(ByVal Box As Control, ByVal Points() As Point, ByVal PosX As String, ByVal PosY As String, ByVal Zoom As String, ByVal Mirror As Integer)
+        Dim BoxGraphics As Graphics = Graphics.FromHwnd(Box.Handle)
+        Dim i As Integer
+        Try
+            BoxGraphics.Clear(Box.BackColor)
+            BoxGraphics.TranslateTransform(CSng(PosX), CSng(PosY))
+            For i = 0 To UBound(Points)
+                Points(i) = New Point(TrackNodes(i).CentreX / CDbl(Zoom) * Mirror, TrackNodes(i).CentreY / CDbl(Zoom) * -Mirror)
+            Next i
+            BoxGraphics.DrawPolygon(Pens.Gray, Points)
+        Catch
+        End Try
+        BoxGraphics.Dispose()
+    End Sub
 
     ''' <summary>
     ''' Names a packet from its type in DataByte2. For some types it also passes the whole packet to

@@ -321,13 +321,15 @@ Module receive
 
 
         Select Case og.Gear
-            Case -1
-                Gear = "R"
             Case 0
+                Gear = "R"
+            Case 1
                 Gear = "N"
-            Case 1 To 8
+            Case 2 To 9
                 Gear = og.Gear - 1
         End Select
+        DM1 = og.Display1
+        DM2 = og.Display2
         Racetime = og.Time
     End Sub
     Public Function AddZeroes(ByVal strAdd As String) As String
@@ -343,7 +345,7 @@ Module receive
         Sekunden = Wert \ 1000
         Minuten = Trim(Str(Sekunden \ 60))
         RestSekunden = AddZeroes(Trim(Str(Sekunden - 60 * (Sekunden \ 60))))
-        Hundertstel = AddZeroes(Trim(Str(Wert - Sekunden * 1000) / 10))
+        Hundertstel = AddZeroes(Trim(Str((Wert - Sekunden * 1000) \ 10)))
         strZeit = Minuten & ":" & RestSekunden & "." & Hundertstel
         Return strZeit
     End Function
