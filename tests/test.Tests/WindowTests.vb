@@ -1,0 +1,151 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Text
+Imports Microsoft.DirectX.Direct3D
+
+Public Class WindowTests
+    Private Shared Sub Pump(ByVal Until As Func(Of Boolean))
+        Dim Limit As Date = Now.AddSeconds(10)
+        While Not Until() AndAlso Now < Limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    Private Shared Function Waited(ByVal Milliseconds As Integer) As Func(Of Boolean)
+        Dim Limit As Date = Now.AddMilliseconds(Milliseconds)
+        Return Function() Now >= Limit
+    End Function
+
+    ''' <summary>
+    ''' The device that a DirectX window draws with.
+    ''' </summary>
+    Private Shared Function DeviceOf(ByVal View As Form) As Device
+        Return CType(View.GetType().GetField("gD3DDevice9", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(View), Device)
+    End Function
+
+    ''' <summary>
+    ''' Karten\Name.pth next to the program: a square whose corners lie 100 pixels (at the default
+    ''' zoom) from the centre in X and Y.
+    ''' </summary>
+    Private Shared Sub WriteTrack(ByVal Name As String)
+        Dim Folder As String = Path.Combine(Application.StartupPath, "Karten")
+        Directory.CreateDirectory(Folder)
+        Using Writer As New BinaryWriter(File.Create(Path.Combine(Folder, Name & ".pth")))
+            Writer.Write(Encoding.ASCII.GetBytes("SRPATH"))
+            Writer.Write(New Byte() {0, 0})
+            Writer.Write(4)
+            Writer.Write(0)
+            For Each Corner As Integer() In {({-1, -1}), ({1, -1}), ({1, 1}), ({-1, 1})}
+                Writer.Write(Corner(0) * 25000000)
+                Writer.Write(Corner(1) * 25000000)
+                Writer.Write(New Byte(31) {})
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StartShowsTheMainWindowWithTheConnectDialog()
+        Dim App As Object = test.My.MyProject.Application
+        Dim Base As Type = GetType(Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase)
+        Base.GetMethod("OnCreateMainForm", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(App, Nothing)
+        Dim Main As Form = CType(Base.GetProperty("MainForm", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(App), Form)
+        Assert.IsType(Of frmTool)(Main)
+        Assert.True(Main.IsMdiContainer)
+        Main.Show()
+        Pump(Waited(100))
+        Assert.True(test.My.MyProject.Forms.frmConnect.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub TimerFillsTheInfoWindows()
+        FahrerAnzahl = 3
+        RaceLaps = 5
+        RaceLocation = "BL1"
+        Racetime = "83456"
+        AktPosition = 2
+        AktLap = 3
+        FrontDriverName = "Bob"
+        BehindGap = "0:02.00"
+        DM1 = "Lap 2/5"
+        test.My.MyProject.Forms.frmTool.Show()
+        Pump(Waited(300))
+        With test.My.MyProject.Forms
+            Assert.Equal("Blackwood", .frmDriverRaceInfo.txtLocation.Text)
+            Assert.Equal("1:23.45", .frmDriverRaceInfo.txtRacetime.Text)
+            Assert.Equal("3", .frmDriverRaceInfo.txtNumberOfDrivers.Text)
+            Assert.Equal("2 / 3", .frmActiveDriver.lblPosition.Text)
+            Assert.Equal("3 / 5", .frmActiveDriver.lblLaps.Text)
+            Assert.Equal("Bob", .frmActiveDriver.lblFrontName.Text)
+            Assert.Equal("0:02.00", .frmActiveDriver.lblBehindGap.Text)
+            Assert.Equal("Lap 2/5", .frmInCar.lblDM1.Text)
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub FullscreenViewDrawsTheRaceUntilEscape()
+        WriteTrack("T1")
+        RaceLocation = "T1"
+        FahrModus = "Race"
+        ReDim DriverList(8, 1)
+        DriverList(0, 0) = "1" : DriverList(1, 0) = "Alice" : DriverList(3, 0) = "02"
+        DriverList(0, 1) = "2" : DriverList(1, 1) = "Bob" : DriverList(3, 1) = "01"
+        BestLap = 83456
+        BestLapDriver = "Alice"
+        RPM = 6500
+        Speed = "122"
+        Gear = "3"
+        Dim Tool As frmTool = test.My.MyProject.Forms.frmTool
+        Tool.cmdRangliste.Enabled = False
+        Dim View As frmDX = test.My.MyProject.Forms.frmDX
+        Dim Frames As Device = Nothing
+        Dim Escape As New Timer With {.Interval = 500}
+        AddHandler Escape.Tick, Sub()
+                                    Escape.Stop()
+                                    Frames = DeviceOf(View)
+                                    GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(View, {New KeyPressEventArgs(ChrW(27))})
+                                End Sub
+        Escape.Start()
+        View.Show()
+        Pump(Function() View.IsDisposed)
+        Assert.True(View.IsDisposed)
+        Assert.True(Tool.cmdRangliste.Enabled)
+        Assert.Equal({"01  Bob  ", "02  Alice  "}, Frames.Texts.Where(Function(Text) Text Like "0#  *"))
+        Assert.Contains("Best Lap:  1:23.45  Alice", Frames.Texts)
+        Assert.Contains("6500 rpm", Frames.Texts)
+        Assert.Contains("122 km/h", Frames.Texts)
+        Assert.Contains("Gear:  3", Frames.Texts)
+    End Sub
+
+    <Fact>
+    Public Sub RpmWindowDrawsItsGauge()
+        RPM = 4200
+        Speed = "088"
+        Gear = "4"
+        Dim Window As frmRPM = test.My.MyProject.Forms.frmRPM
+        Window.Show()
+        Pump(Waited(200))
+        Dim Texts As String() = DeviceOf(Window).Texts
+        Window.Close()
+        Assert.Equal({"4200 rpm", "088 km/h", "4"}, Texts)
+    End Sub
+
+    <Fact>
+    Public Sub TrackWindowDrawsTheTrackFile()
+        WriteTrack("T2")
+        RaceLocation = "T2"
+        Dim Map As frmTrack = test.My.MyProject.Forms.frmTrack
+        Map.Show()
+        Pump(Waited(200))
+        Map.StreckeEinlesen()
+        Assert.Equal(4, TrackNodes.Length)
+        Assert.Equal(25000000, TrackNodes(2).CentreX)
+        Map.StreckeZeichnen()
+        ' The square's top side runs 100 pixels above the origin at 300, 300.
+        Using Shot As New Bitmap(1, 1), Screen As Graphics = Graphics.FromImage(Shot)
+            Screen.CopyFromScreen(Map.Box1.PointToScreen(New Point(300, 200)), Point.Empty, Shot.Size)
+            Map.Close()
+            Assert.NotEqual(Map.Box1.BackColor.ToArgb(), Shot.GetPixel(0, 0).ToArgb())
+        End Using
+    End Sub
+End Class
