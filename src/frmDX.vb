@@ -62,7 +62,7 @@ Public Class frmDX
     ' ################################################ Begin Rendering Loop ####################################
     '
     '   PURPOSE:    Initialization DirectX Device and Start Rendering Loop
-    '
+    '               (once the form is shown, so that its window is on the screen)
 
     Private Sub frmMain_Load( _
     ByVal sender As Object, _
@@ -372,7 +372,7 @@ Public Class frmDX
     ByVal e As System.Windows.Forms.KeyPressEventArgs _
     ) Handles MyBase.KeyPress
 
-        ' Escape clears the running flag, so the loop in Load ends and TerminateDX runs before the
+        ' Escape clears the running flag, so the loop in Shown ends and TerminateDX runs before the
         ' form closes.
         If Asc(e.KeyChar) = 27 Then
             bolRunning = False
