@@ -3,7 +3,7 @@
 ''' </summary>
 Public Class frmConnect
     Private Sub cmdConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdConnect.Click
-        frmTool.Connect(txtIP.Text, CInt(txtPort.Text), txtPass.Text)
+        frmTool.Connect(txtIP.Text, Val(txtPort.Text), txtPass.Text)
         Me.Close()
     End Sub
 End Class

@@ -305,21 +305,6 @@ Module receive
         Speed = Format(CDbl(og.Speed.ToString) * 3.6, "###000")
         RPM = CInt(Format(og.RPM, "###0000"))
         fuel = Format(og.Fuel * 100, "##0.00") & " %"
-        Select Case og.Flags
-            Case &H1, &H11
-                frmInCar.schalten.BackColor = Color.Red
-            Case Else
-                frmInCar.schalten.BackColor = Color.White
-        End Select
-
-        Select Case og.Flags
-            Case &H8, &H9
-                frmInCar.PitSpeed.BackColor = Color.Green
-            Case Else
-                frmInCar.PitSpeed.BackColor = Color.White
-        End Select
-
-
         Select Case og.Gear
             Case 0
                 Gear = "R"

@@ -7,10 +7,12 @@ Imports System.Threading
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Connects the tool through its Connect dialog, first to a port where nothing listens, then to a
-''' loopback listener that plays the game. The tests share that one connection.
+''' Connects the tool through its Connect dialog, first with an empty port, then to a port where
+''' nothing listens, then to a loopback listener that plays the game. The tests share that one
+''' connection.
 ''' </summary>
 Public Class GameConnection
+    Public ReadOnly EmptyPortStatus As String
     Public ReadOnly FailedStatus As String
     Public ReadOnly ConnectedStatus As String
     Public ReadOnly Port As Integer
@@ -23,6 +25,7 @@ Public Class GameConnection
     Public Sub New()
         trdListenerTCP.IsBackground = True
         trdListenerUDP.IsBackground = True
+        EmptyPortStatus = ConnectThrough("")
         Dim Closed As New TcpListener(IPAddress.Loopback, 0)
         Closed.Start()
         Dim ClosedPort As Integer = CType(Closed.LocalEndpoint, IPEndPoint).Port
@@ -41,10 +44,10 @@ Public Class GameConnection
         Next
     End Sub
 
-    Private Shared Function ConnectThrough(ByVal Port As Integer) As String
+    Private Shared Function ConnectThrough(ByVal Port As String) As String
         Dim Dialog As frmConnect = test.My.MyProject.Forms.frmConnect
         Dialog.Show()
-        Dialog.txtPort.Text = CStr(Port)
+        Dialog.txtPort.Text = Port
         Dialog.txtPass.Text = "secret"
         Dialog.cmdConnect.PerformClick()
         Return test.My.MyProject.Forms.frmTool.lblStatus.Text
@@ -81,6 +84,11 @@ Public Class GameConnection
     End Sub
 End Class
 
+<CollectionDefinition("Game")>
+Public Class GameCollection
+    Implements ICollectionFixture(Of GameConnection)
+End Class
+
 Public Module Packets
     ''' <summary>
     ''' Lays out packet fields little-endian: an Integer is a byte, UShort a word, UInteger an
@@ -109,6 +117,16 @@ Public Module Packets
         Return Field
     End Function
 
+    Public Sub SendUdp(ByVal Packet As Byte())
+        Using Udp As New UdpClient()
+            Udp.Send(Packet, Packet.Length, "127.0.0.1", 30000)
+        End Using
+    End Sub
+
+    Public Function OutGauge(ByVal Gear As Integer, Optional ByVal Flags As UShort = 0US) As Byte()
+        Return Pkt(123456UI, Chars("XFG", 4), Flags, Gear, 0, 33.9F, 6500.0F, 0.0F, 90.0F, 0.5F, 0.0F, 0.0F, 0.0F, 0.0F, 1.0F, 0.0F, 0.0F, Chars("Lap 2/5", 16), Chars("Pos 1/3", 16))
+    End Function
+
     Public Sub WaitFor(ByVal Condition As Func(Of Boolean))
         Dim Until As Date = Now.AddSeconds(5)
         While Not Condition() AndAlso Now < Until
@@ -124,9 +142,8 @@ Public Module Packets
     End Function
 End Module
 
+<Collection("Game")>
 Public Class GameTests
-    Implements IClassFixture(Of GameConnection)
-
     Private ReadOnly Con As GameConnection
     Private Shared ReadOnly TinyNpl As Byte() = {4, 3, 1, 14}
 
@@ -149,18 +166,9 @@ Public Class GameTests
         Return Pkt(76, 21, 0, PLID, PLID, 0, 0US, Chars(Name, 24), Chars("", 8), Chars("XFG", 4), Chars("", 16), New Byte(15) {})
     End Function
 
-    Private Shared Sub SendUdp(ByVal Packet As Byte())
-        Using Udp As New UdpClient()
-            Udp.Send(Packet, Packet.Length, "127.0.0.1", 30000)
-        End Using
-    End Sub
-
-    Private Shared Function OutGauge(ByVal Gear As Integer) As Byte()
-        Return Pkt(123456UI, Chars("XFG", 4), 0US, Gear, 0, 33.9F, 6500.0F, 0.0F, 90.0F, 0.5F, 0.0F, 0.0F, 0.0F, 0.0F, 1.0F, 0.0F, 0.0F, Chars("Lap 2/5", 16), Chars("Pos 1/3", 16))
-    End Function
-
     <Fact>
     Public Sub ConnectFailsThenSendsHandshakeAndRequests()
+        Assert.StartsWith("Status:  Failed to connect to: 127.0.0.1 : 0.", Con.EmptyPortStatus)
         Assert.StartsWith("Status:  Failed to connect to: 127.0.0.1 : ", Con.FailedStatus)
         Assert.Contains("Cause:  ", Con.FailedStatus)
         Assert.Equal("Status:  Connected to: 127.0.0.1 : " & Con.Port, Con.ConnectedStatus)

@@ -3,6 +3,8 @@ Imports System.Reflection
 Imports System.Text
 Imports Microsoft.DirectX.Direct3D
 
+' The timer test reads an OutGauge packet through the listener that the shared connection starts.
+<Collection("Game")>
 Public Class WindowTests
     Private Shared Sub Pump(ByVal Until As Func(Of Boolean))
         Dim Limit As Date = Now.AddSeconds(10)
@@ -59,6 +61,8 @@ Public Class WindowTests
 
     <Fact>
     Public Sub TimerFillsTheInfoWindows()
+        SendUdp(OutGauge(3, &H9US))
+        WaitFor(Function() og.Flags = &H9)
         FahrerAnzahl = 3
         RaceLaps = 5
         RaceLocation = "BL1"
@@ -79,6 +83,7 @@ Public Class WindowTests
             Assert.Equal("Bob", .frmActiveDriver.lblFrontName.Text)
             Assert.Equal("0:02.00", .frmActiveDriver.lblBehindGap.Text)
             Assert.Equal("Lap 2/5", .frmInCar.lblDM1.Text)
+            Assert.Equal(Color.Green, .frmInCar.PitSpeed.BackColor)
         End With
     End Sub
 
