@@ -42,20 +42,25 @@ Module Program
     End Sub
 
     ''' <summary>
-    ''' One whole packet, whose first byte is its size, or Nothing once the tool has disconnected.
+    ''' One whole packet, whose first byte is its size, or Nothing once the tool has disconnected (a closed
+    ''' connection or a reset).
     ''' </summary>
     Private Function ReadPacket(ByVal Stream As Stream) As Byte()
-        Dim Size As Integer = Stream.ReadByte()
-        If Size <= 0 Then Return Nothing
-        Dim Packet(Size - 1) As Byte
-        Packet(0) = CByte(Size)
-        Dim Done As Integer = 1
-        While Done < Size
-            Dim Count As Integer = Stream.Read(Packet, Done, Size - Done)
-            If Count = 0 Then Return Nothing
-            Done += Count
-        End While
-        Return Packet
+        Try
+            Dim Size As Integer = Stream.ReadByte()
+            If Size <= 0 Then Return Nothing
+            Dim Packet(Size - 1) As Byte
+            Packet(0) = CByte(Size)
+            Dim Done As Integer = 1
+            While Done < Size
+                Dim Count As Integer = Stream.Read(Packet, Done, Size - Done)
+                If Count = 0 Then Return Nothing
+                Done += Count
+            End While
+            Return Packet
+        Catch Reset As IOException
+            Return Nothing
+        End Try
     End Function
 
     Private Function Describe(ByVal Packet() As Byte) As String
@@ -100,7 +105,12 @@ Module Program
                     Thread.Sleep(CInt(Tokens(1)))
                 Case "tcp"
                     Dim Packet() As Byte = Encode(Tokens)
-                    Tool.GetStream().Write(Packet, 0, Packet.Length)
+                    Try
+                        Tool.GetStream().Write(Packet, 0, Packet.Length)
+                    Catch Gone As Exception When TypeOf Gone Is IOException OrElse TypeOf Gone Is InvalidOperationException
+                        ' The tool has gone: Main's read ends on it and says so.
+                        Return
+                    End Try
                 Case "udp"
                     Dim Packet() As Byte = Encode(Tokens)
                     Udp.Send(Packet, Packet.Length, "127.0.0.1", UDPPort)
