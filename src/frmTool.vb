@@ -70,15 +70,15 @@ Public Class frmTool
         frmInCar.lblGear.Text = Gear
         frmInCar.lblDM1.Text = DM1
         frmInCar.lblDM2.Text = DM2
-        Select Case og.Flags
-            Case &H1, &H11
+        Select Case og.Flags And &H1
+            Case &H1
                 frmInCar.schalten.BackColor = Color.Red
             Case Else
                 frmInCar.schalten.BackColor = Color.White
         End Select
 
-        Select Case og.Flags
-            Case &H8, &H9
+        Select Case og.Flags And &H8
+            Case &H8
                 frmInCar.PitSpeed.BackColor = Color.Green
             Case Else
                 frmInCar.PitSpeed.BackColor = Color.White

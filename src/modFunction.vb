@@ -130,10 +130,10 @@ Partial Module modFunction
         strStr = Replace(strStr, "^c", ":")
         strStr = Replace(strStr, "^d", "\")
         strStr = Replace(strStr, "^l", "<")
+        strStr = Replace(strStr, "?", "ö")
         strStr = Replace(strStr, "^q", "?")
         strStr = Replace(strStr, "^r", ">")
         strStr = Replace(strStr, "^s", "/")
-        strStr = Replace(strStr, "?", "ö")
         strStr = Replace(strStr, "^t", Chr(34))
         strStr = Replace(strStr, "^v", "|")
         ' Colour codes are dropped without a replacement, so "^1Max^7 Speed" becomes "Max Speed".

@@ -27,7 +27,12 @@ Module modListen
         Datacount = 0
 
         Do
-            bufSize = stream.Read(bytesFrom, 0, tcpClient.ReceiveBufferSize)
+            ' A reset by the game ends the connection as a close does.
+            Try
+                bufSize = stream.Read(bytesFrom, 0, tcpClient.ReceiveBufferSize)
+            Catch ex As IOException
+                bufSize = 0
+            End Try
             If bufSize > 0 Then
                 X = 0
                 If Datacount > 0 Then
@@ -36,12 +41,13 @@ Module modListen
                         dataFromClient(i) = bytesFrom(X)
                         X += 1
                     Next
+                    If i > len Then Console.WriteLine(PACKETTYPES(dataFromClient, dataFromClient(1), dataFromClient(3)))
                 End If
                 Datacount = 0
-                len = bytesFrom(0) - 1
+                len = bytesFrom(X) - 1
                 Do
                     If len < 3 Or X + len >= bufSize Then
-                        restSize = (X + len) - bufSize
+                        restSize = (X + len) - bufSize + 1
                         Exit Do
                     End If
                     ReDim dataFromClient(len)
@@ -51,7 +57,7 @@ Module modListen
                     Next
                     Console.WriteLine(PACKETTYPES(dataFromClient, dataFromClient(1), dataFromClient(3)))
                     len = bytesFrom(X) - 1
-                    restSize = (X + len) - bufSize
+                    restSize = (X + len) - bufSize + 1
                 Loop Until (X + len >= bufSize) Or len <= 0
                 If restSize > 0 And len > 0 Then
                     ReDim dataFromClient(len)
@@ -65,7 +71,8 @@ Module modListen
             End If
 
             Active = True
-        Loop While (stream IsNot Nothing)
+            ' Read gives 0 once the game has closed the connection.
+        Loop While (stream IsNot Nothing) And bufSize > 0
         Active = False
     End Sub
     'Udp Listenthread der die empfangenen Packete verarbeitet und Losreist 

@@ -261,6 +261,12 @@ Public Class GameTests
         Assert.Equal(100000000, BestLap)
         Con.Send(Pkt(4, 3, 0, 0))
         Assert.Equal(Pkt(4, 3, 0, 0), Con.Answer())
+        ' A packet split over two reads, the second of which holds one more packet.
+        Con.Send(Pkt(4, 3, 0))
+        Thread.Sleep(200)
+        Con.Send(Pkt(0, 4, 3, 0, 0))
+        Assert.Equal(Pkt(4, 3, 0, 0), Con.Answer())
+        Assert.Equal(Pkt(4, 3, 0, 0), Con.Answer())
         Con.Send(Pkt(4, 23, 0, 1))
         Assert.Equal(TinyNpl, Con.Answer())
         Con.Send(Pkt(20, 34, 0, 1, 0UI, 0UI, 0, 0, 0, 0, 0US, 0US))
@@ -280,6 +286,32 @@ Public Class GameTests
         Assert.Equal(3, RaceLaps)
         Assert.Equal(100000000, BestLap)
         Assert.Equal(100000000, BestSplit2)
+    End Sub
+
+    ''' <summary>
+    ''' A second connection, which its game closes.
+    ''' </summary>
+    <Fact>
+    Public Sub ListenerEndsWhenTheGameCloses()
+        Dim Original As TcpClient = Packet.tcpClient
+        Try
+            Dim Listener As New TcpListener(IPAddress.Loopback, 0)
+            Listener.Start()
+            Packet.tcpClient = New TcpClient()
+            Packet.tcpClient.Connect(IPAddress.Loopback, CType(Listener.LocalEndpoint, IPEndPoint).Port)
+            Dim Game As TcpClient = Listener.AcceptTcpClient()
+            Listener.Stop()
+            Dim Reader As New Thread(AddressOf listenTCP) With {.IsBackground = True}
+            Active = False
+            Reader.Start()
+            Game.GetStream().Write(Pkt(4, 3, 0, 0), 0, 4)
+            WaitFor(Function() Active)
+            Game.Close()
+            Assert.True(Reader.Join(5000))
+            Assert.False(Active)
+        Finally
+            Packet.tcpClient = Original
+        End Try
     End Sub
 
     <Fact>
