@@ -55,8 +55,10 @@ Public Class frmDX
     ByVal sender As Object, _
     ByVal e As System.Windows.Forms.FormClosingEventArgs _
     ) Handles Me.FormClosing
-        ' The tool form's DirectX button is enabled again whenever this form closes.
+        ' The tool form's DirectX button is enabled again whenever this form closes, and the
+        ' rendering loop ends, also when the window is closed without Escape.
         frmTool.cmdRangliste.Enabled = True
+        bolRunning = False
     End Sub
 
     ' ################################################ Begin Rendering Loop ####################################
@@ -82,12 +84,14 @@ Public Class frmDX
             If Not InitializationDX() Then
                 MessageBox.Show("Failed to create Device. END.")
                 Me.Close()
+                Exit Sub
             End If
 
             'Create a font
             If Not CreateDXFont() Then
                 MessageBox.Show("Failed to create Font Object. END.")
                 Me.Close()
+                Exit Sub
             End If
 
             'create a running flag for the rendering loop
@@ -173,12 +177,14 @@ Public Class frmDX
             'Load Texture
             Try
                 ' The color key makes opaque black texels transparent, so the black around the
-                ' gauge art is not drawn.
-                TexNeedle = TextureLoader.FromFile(gD3DDevice9, Application.StartupPath & "\Grafik\zeiger.dds", 252, 251, 0, Usage.None, Format.A8B8G8R8, Pool.Managed, Filter.None, Filter.None, &HFF000000)
-                TexRPM = TextureLoader.FromFile(gD3DDevice9, Application.StartupPath & "\Grafik\gauges_rpm.dds", 252, 251, 0, Usage.None, Format.A8B8G8R8, Pool.Managed, Filter.None, Filter.None, &HFF000000)
-                TexBack = TextureLoader.FromFile(gD3DDevice9, Application.StartupPath & "\Grafik\gridbackround.JPG", 340, 17, 0, Usage.None, Format.A8B8G8R8, Pool.Managed, Filter.None, Filter.None, &HFF000000)
+                ' gauge art is not drawn. The textures are loaded with the first frame and kept
+                ' until TerminateDX.
+                If TexNeedle Is Nothing Then TexNeedle = TextureLoader.FromFile(gD3DDevice9, Application.StartupPath & "\Grafik\zeiger.dds", 252, 251, 0, Usage.None, Format.A8B8G8R8, Pool.Managed, Filter.None, Filter.None, &HFF000000)
+                If TexRPM Is Nothing Then TexRPM = TextureLoader.FromFile(gD3DDevice9, Application.StartupPath & "\Grafik\gauges_rpm.dds", 252, 251, 0, Usage.None, Format.A8B8G8R8, Pool.Managed, Filter.None, Filter.None, &HFF000000)
+                If TexBack Is Nothing Then TexBack = TextureLoader.FromFile(gD3DDevice9, Application.StartupPath & "\Grafik\gridbackround.JPG", 340, 17, 0, Usage.None, Format.A8B8G8R8, Pool.Managed, Filter.None, Filter.None, &HFF000000)
             Catch ex As Exception
                 MessageBox.Show("Failed to load textures")
+                bolRunning = False
                 Exit Sub
             End Try
 
@@ -359,7 +365,15 @@ Public Class frmDX
 
     Private Sub TerminateDX()
 
-        'Release the device object
+        'Release the sprites, fonts and textures, then the device object
+        gSprite.Dispose()
+        gSpriteTex.Dispose()
+        gD3DXFont.Dispose()
+        gD3DXFontSpeed.Dispose()
+        gD3DXFontGear.Dispose()
+        If TexNeedle IsNot Nothing Then TexNeedle.Dispose()
+        If TexRPM IsNot Nothing Then TexRPM.Dispose()
+        If TexBack IsNot Nothing Then TexBack.Dispose()
         gD3DDevice9.Dispose()
 
     End Sub
@@ -413,8 +427,10 @@ Public Class frmDX
             gD3DXFontSpeed = New Font(gD3DDevice9, f2)
             gD3DXFontGear = New Font(gD3DDevice9, f3)
 
-            'We won't be needing the GDI font anymore, so let's get rid of it
+            'We won't be needing the GDI fonts anymore, so let's get rid of them
             f.Dispose()
+            f2.Dispose()
+            f3.Dispose()
 
             'Font creatd succesfully
             Return True
@@ -426,9 +442,10 @@ Public Class frmDX
     End Function
 
     Public Sub StreckeEinlesen()
-        ' The path file is Karten\<RaceLocation>.pth under the startup folder.
+        ' The path file is Karten\<RaceLocation>.pth under the startup folder. Before a track is
+        ' known, or without its file, it reads as a header without nodes, and no track is drawn.
         path = Application.StartupPath & "\Karten\" & RaceLocation & ".pth"
-        fs = System.IO.File.ReadAllBytes(path)
+        fs = If(System.IO.File.Exists(path), System.IO.File.ReadAllBytes(path), New Byte(15) {})
         ' The path file is a 16-byte header followed by 40-byte node records, so a 4016-byte file
         ' gives (4016 - 16) / 40 = 100 nodes.
         Anzahl = (CInt((fs.Length - 16) / 40))
@@ -506,6 +523,9 @@ Public Class frmDX
 
         Catch
         End Try
+        myGraphics.Dispose()
+        myFont.Dispose()
+        myBrush.Dispose()
 
     End Sub
 
@@ -514,7 +534,8 @@ Public Class frmDX
     ByVal e As System.Windows.Forms.MouseEventArgs _
     ) Handles MyBase.MouseWheel
         ' Despite its name, this handles the form's wheel event. A notch with Delta 120 takes
-        ' 12000 off the divisor, so turning the wheel forward enlarges the map.
-        txtZoom.Text = CStr(CDbl(txtZoom.Text) - (100 * e.Delta))
+        ' 12000 off the divisor, so turning the wheel forward enlarges the map, as long as the
+        ' divisor stays above zero.
+        If CDbl(txtZoom.Text) > 100 * e.Delta Then txtZoom.Text = CStr(CDbl(txtZoom.Text) - (100 * e.Delta))
     End Sub
 End Class

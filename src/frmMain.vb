@@ -42,11 +42,13 @@ Public Class frmMain
         If Not InitializationDX() Then
             MessageBox.Show("Device konnte nicht erstellt werden. Das Beispiel wird beendet.")
             Me.Close()
+            Exit Sub
         End If
         ' Font erzeugen
         If Not CreateDXFont() Then
             MessageBox.Show("Das Direct3D Font Objekt konnte nicht erzeugt werden. Das Beispiel wird beendet.")
             Me.Close()
+            Exit Sub
         End If
         ' Render Schleife aktivieren
         bolRunning = True
@@ -91,6 +93,12 @@ Public Class frmMain
     End Sub
 
     Private Sub TerminateDX()
+        ' Sprites und Fonts freigeben
+        gSprite.Dispose()
+        gSpriteTex.Dispose()
+        gD3DXFont.Dispose()
+        gD3DXFontSpeed.Dispose()
+        gD3DXFontGear.Dispose()
         ' 3D Device freigeben
         gD3DDevice9.Dispose()
     End Sub
@@ -128,8 +136,10 @@ Public Class frmMain
             gD3DXFont = New Direct3D.Font(gD3DDevice9, MyFont)
             gD3DXFontSpeed = New Direct3D.Font(gD3DDevice9, MyFontSpeed)
             gD3DXFontGear = New Direct3D.Font(gD3DDevice9, MyFontFuel)
-            ' Standard Font freigeben
+            ' Standard Fonts freigeben
             MyFont.Dispose()
+            MyFontSpeed.Dispose()
+            MyFontFuel.Dispose()
             Return True
         Catch ex As Exception
             Return False

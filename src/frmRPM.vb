@@ -64,8 +64,10 @@ Public Class frmRPM
             gD3DXFont = New Direct3D.Font(gD3DDevice9, MyFont)
             gD3DXFontSpeed = New Direct3D.Font(gD3DDevice9, MyFontSpeed)
             gD3DXFontGear = New Direct3D.Font(gD3DDevice9, MyFontFuel)
-            ' Standard Font freigeben
+            ' Standard Fonts freigeben
             MyFont.Dispose()
+            MyFontSpeed.Dispose()
+            MyFontFuel.Dispose()
             Return True
         Catch ex As Exception
             Return False
@@ -87,11 +89,16 @@ Public Class frmRPM
     End Sub
 
     Private Sub TerminateDX()
-        ' Systemobjekte wieder freigeben
-        gSprite.Dispose()
+        ' Systemobjekte wieder freigeben. After a failed initialization some of them were never
+        ' created.
+        If gSprite IsNot Nothing Then gSprite.Dispose()
+        If gSpriteTex IsNot Nothing Then gSpriteTex.Dispose()
+        If gD3DXFont IsNot Nothing Then gD3DXFont.Dispose()
+        If gD3DXFontSpeed IsNot Nothing Then gD3DXFontSpeed.Dispose()
+        If gD3DXFontGear IsNot Nothing Then gD3DXFontGear.Dispose()
 
         ' 3D Device freigeben
-        gD3DDevice9.Dispose()
+        If gD3DDevice9 IsNot Nothing Then gD3DDevice9.Dispose()
 
     End Sub
 
@@ -133,11 +140,13 @@ Public Class frmRPM
         If Not InitializationDX() Then
             MessageBox.Show("Der 3D Device konnte nicht initialisiert werden. Das Beispiel wird beendet.")
             Me.Close()
+            Exit Sub
         End If
         ' Font erzeugen
         If Not CreateDXFont() Then
             MessageBox.Show("Das Direct3D Font Objekt konnte nicht erzeugt werden. Das Beispiel wird beendet.")
             Me.Close()
+            Exit Sub
         End If
         ' Rendering starten
         Render3D()

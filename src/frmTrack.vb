@@ -46,12 +46,12 @@ Public Class frmTrack
         Dim block(15) As Byte
         Dim sizeRead As Integer
 
-        ' The file is Karten\<RaceLocation>.pth under the startup folder; if that file does not
-        ' exist, ReadAllBytes throws.
+        ' The file is Karten\<RaceLocation>.pth under the startup folder. Before a track is known,
+        ' or without its file, it reads as a header without nodes, and no track is drawn.
         path = Application.StartupPath & "\Karten\" & RaceLocation & ".pth"
 
 
-        fs = IO.File.ReadAllBytes(path)
+        fs = If(IO.File.Exists(path), IO.File.ReadAllBytes(path), New Byte(15) {})
 
         ' The file is a 16-byte header followed by 40-byte node records, e.g. 4016 bytes give
         ' (4016 - 16) / 40 = 100 nodes.
@@ -132,6 +132,9 @@ Public Class frmTrack
         Catch
 
         End Try
+        myGraphics.Dispose()
+        Font.Dispose()
+        Brush.Dispose()
 
     End Sub
 
@@ -143,8 +146,8 @@ Public Class frmTrack
 
     Private Sub frmDiagramm_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseWheel
         ' One wheel notch usually has a Delta of 120, so the divisor changes by 12000, e.g. 250000
-        ' becomes 238000. Turning forward lowers it and zooms in.
-        txtZoom.Text = CStr(CDbl(txtZoom.Text) - (100 * e.Delta))
+        ' becomes 238000. Turning forward lowers it and zooms in, as long as it stays above zero.
+        If CDbl(txtZoom.Text) > 100 * e.Delta Then txtZoom.Text = CStr(CDbl(txtZoom.Text) - (100 * e.Delta))
 
     End Sub
 

@@ -19,8 +19,8 @@ Module modGauge
     End Sub
 
     ''' <summary>
-    ''' A whole frame that holds only the gauge. The gauge art is loaded on every frame, as frmDX does.
-    ''' Nothing is drawn before the device exists.
+    ''' A whole frame that holds only the gauge. The gauge art is loaded for the frame and released after
+    ''' it. Nothing is drawn before the device exists.
     ''' </summary>
     Public Sub RenderGauge(ByVal Device As Device, ByVal Sprite As Sprite, ByVal FontSpeed As Font, ByVal FontGear As Font)
         If Device Is Nothing Then Exit Sub
@@ -33,5 +33,7 @@ Module modGauge
         Sprite.End()
         Device.EndScene()
         Device.Present()
+        TexNeedle.Dispose()
+        TexRPM.Dispose()
     End Sub
 End Module

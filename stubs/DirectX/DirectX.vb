@@ -110,7 +110,14 @@ Namespace Microsoft.DirectX.Direct3D
         End Sub
     End Class
 
+    ''' <summary>
+    ''' Holds nothing: Draw2D draws a texture as its outlined rectangle.
+    ''' </summary>
     Public Class Texture
+        Implements IDisposable
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Public Class TextureLoader
@@ -157,6 +164,8 @@ Namespace Microsoft.DirectX.Direct3D
     End Class
 
     Public Class Font
+        Implements IDisposable
+
         Private ReadOnly GdiFont As System.Drawing.Font
 
         Public Sub New(ByVal device As Device, ByVal font As System.Drawing.Font)
@@ -174,6 +183,10 @@ Namespace Microsoft.DirectX.Direct3D
             sprite.Device.Drawn.Add(text)
             Return CInt(GdiFont.GetHeight())
         End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            GdiFont.Dispose()
+        End Sub
     End Class
 
 End Namespace

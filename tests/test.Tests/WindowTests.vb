@@ -122,6 +122,36 @@ Public Class WindowTests
         Assert.Contains("Gear:  3", Frames.Texts)
     End Sub
 
+    ''' <summary>
+    ''' Without its art the view says so once and closes. The timer closes each message box, and
+    ''' after a second presses Escape.
+    ''' </summary>
+    <Fact>
+    Public Sub FullscreenViewWithoutItsArtSaysSoOnce()
+        Dim Art As String = Path.Combine(Application.StartupPath, "Grafik")
+        Dim View As frmDX = test.My.MyProject.Forms.frmDX
+        Dim Boxes As Integer = 0
+        Dim Escape As Func(Of Boolean) = Waited(1000)
+        Dim Closer As New Timer With {.Interval = 50}
+        AddHandler Closer.Tick, Sub()
+                                    For Each Box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(Open) Open.Modal).ToList()
+                                        Boxes += 1
+                                        Box.Close()
+                                    Next
+                                    If Escape() Then GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(View, {New KeyPressEventArgs(ChrW(27))})
+                                End Sub
+        Directory.Move(Art, Art & ".away")
+        Try
+            Closer.Start()
+            View.Show()
+            Pump(Function() View.IsDisposed)
+        Finally
+            Closer.Stop()
+            Directory.Move(Art & ".away", Art)
+        End Try
+        Assert.Equal(1, Boxes)
+    End Sub
+
     <Fact>
     Public Sub RpmWindowDrawsItsGauge()
         RPM = 4200
@@ -138,10 +168,13 @@ Public Class WindowTests
     <Fact>
     Public Sub TrackWindowDrawsTheTrackFile()
         WriteTrack("T2")
-        RaceLocation = "T2"
+        ' No track is known yet.
+        RaceLocation = ""
         Dim Map As frmTrack = test.My.MyProject.Forms.frmTrack
         Map.Show()
         Pump(Waited(200))
+        Assert.Empty(TrackNodes)
+        RaceLocation = "T2"
         Map.StreckeEinlesen()
         Assert.Equal(4, TrackNodes.Length)
         Assert.Equal(25000000, TrackNodes(2).CentreX)
