@@ -27,6 +27,13 @@ Public Class WindowTests
     End Function
 
     ''' <summary>
+    ''' Escape, as the full-screen view's KeyPress gets it.
+    ''' </summary>
+    Private Shared Sub PressEscape(ByVal View As Form)
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(View, {New KeyPressEventArgs(ChrW(27))})
+    End Sub
+
+    ''' <summary>
     ''' Karten\Name.pth next to the program: a square whose corners lie 100 pixels (at the default
     ''' zoom) from the centre in X and Y.
     ''' </summary>
@@ -108,7 +115,7 @@ Public Class WindowTests
         AddHandler Escape.Tick, Sub()
                                     Escape.Stop()
                                     Frames = DeviceOf(View)
-                                    GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(View, {New KeyPressEventArgs(ChrW(27))})
+                                    PressEscape(View)
                                 End Sub
         Escape.Start()
         View.Show()
@@ -138,7 +145,7 @@ Public Class WindowTests
                                         Boxes += 1
                                         Box.Close()
                                     Next
-                                    If Escape() Then GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(View, {New KeyPressEventArgs(ChrW(27))})
+                                    If Escape() Then PressEscape(View)
                                 End Sub
         Directory.Move(Art, Art & ".away")
         Try
