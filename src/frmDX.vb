@@ -66,7 +66,7 @@ Public Class frmDX
     '   PURPOSE:    Initialization DirectX Device and Start Rendering Loop
     '               (once the form is shown, so that its window is on the screen)
 
-    Private Sub frmMain_Load( _
+    Private Sub frmDX_Shown( _
     ByVal sender As Object, _
     ByVal e As System.EventArgs _
     ) _
@@ -529,13 +529,12 @@ Public Class frmDX
 
     End Sub
 
-    Private Sub boxTrack_MouseWheel( _
+    Private Sub frmDX_MouseWheel( _
     ByVal sender As Object, _
     ByVal e As System.Windows.Forms.MouseEventArgs _
     ) Handles MyBase.MouseWheel
-        ' Despite its name, this handles the form's wheel event. A notch with Delta 120 takes
-        ' 12000 off the divisor, so turning the wheel forward enlarges the map, as long as the
-        ' divisor stays above zero.
+        ' A notch with Delta 120 takes 12000 off the divisor, so turning the wheel forward enlarges
+        ' the map, as long as the divisor stays above zero.
         If CDbl(txtZoom.Text) > 100 * e.Delta Then txtZoom.Text = CStr(CDbl(txtZoom.Text) - (100 * e.Delta))
     End Sub
 End Class

@@ -102,7 +102,7 @@ Public Class frmRPM
 
     End Sub
 
-    Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmRPM_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' Systemobjekte wieder freigeben
         TerminateDX()
 
@@ -111,12 +111,12 @@ Public Class frmRPM
     ''' <summary>
     ''' This form has no render loop. Drawing happens only on Paint, Resize and Load.
     ''' </summary>
-    Private Sub frmMain_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub frmRPM_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Render3D()
 
     End Sub
 
-    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub frmRPM_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
 
         Try
             ' Keeps the window at least 50 pixels tall before redrawing. The catch repeats both

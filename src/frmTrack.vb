@@ -24,17 +24,17 @@ Public Class frmTrack
     ''' Activated and GotFocus both reload the node file, so a changed RaceLocation shows up once
     ''' the form is focused again.
     ''' </summary>
-    Private Sub frmDiagramm_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub frmTrack_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Me.StreckeEinlesen()
         Me.StreckeZeichnen()
     End Sub
 
-    Private Sub frmDiagramm_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
+    Private Sub frmTrack_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
         Me.StreckeEinlesen()
         Me.StreckeZeichnen()
     End Sub
 
-    Private Sub frmDiagramm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTrack_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.StreckeEinlesen()
         Me.Box1.Show()
 
@@ -144,7 +144,7 @@ Public Class frmTrack
         AutoEinzeichnen()
     End Sub
 
-    Private Sub frmDiagramm_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseWheel
+    Private Sub frmTrack_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseWheel
         ' One wheel notch usually has a Delta of 120, so the divisor changes by 12000, e.g. 250000
         ' becomes 238000. Turning forward lowers it and zooms in, as long as it stays above zero.
         If CDbl(txtZoom.Text) > 100 * e.Delta Then txtZoom.Text = CStr(CDbl(txtZoom.Text) - (100 * e.Delta))
