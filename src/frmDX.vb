@@ -22,10 +22,7 @@ Public Class frmDX
     Dim gSprite As Sprite
     Dim gSpriteTex As Sprite
 
-    ''' <summary>
-    ''' Atan(1) is a quarter of pi, so this gives pi.
-    ''' </summary>
-    Dim PI As Single = System.Math.Atan(1.0) * 4.0
+    Dim PI As Single = Math.PI
     Dim SpriteSize As SizeF
     Dim PointCenter As PointF
     Dim PointPos As PointF

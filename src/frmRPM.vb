@@ -14,10 +14,7 @@ Public Class frmRPM
     Dim gSpriteTex As Sprite
 
 
-    ''' <summary>
-    ''' Atan(1) is a quarter of pi, so this yields pi, stored as a Single.
-    ''' </summary>
-    Dim PI As Single = Math.Atan(1) * 4
+    Dim PI As Single = Math.PI
     Dim SpriteSize As SizeF
     Dim PointCenter, PointPos As PointF
 
