@@ -478,7 +478,6 @@ Public Class frmDX
         AutoEinzeichnen()
     End Sub
 
-    ' Sub AutoEinzeichnen
     Public Sub AutoEinzeichnen()
         Dim myFont As New Drawing.Font("Arial", 8)
         Dim myBrush As New SolidBrush(Color.White)

@@ -5,7 +5,7 @@ Public Class frmTool
             lblStatus.Text = "Status:  Connected to: " & IP & " : " & Port
             ' This is reached only after tcpClient.Connect succeeds, and it is given Port + 1, not
             ' Port.
-            InSimInit(Port + 1, 44, Pass.ToString, " InSim-Tool")
+            InSimInit(Port + 1, 44, Pass, " InSim-Tool")
             trdListenerTCP.Start()
             StateRequest()
             FahrerAbfragen()
@@ -103,7 +103,7 @@ Public Class frmTool
         frmDriverRaceInfo.txtDriverID.Text = AktPlayerID.ToString
         frmDriverRaceInfo.txtDriverPosition.Text = AktPosition.ToString
         frmDriverRaceInfo.txtDriverName.Text = DriverName(AktPlayerID)
-        frmDriverRaceInfo.txtDriverCar.Text = AktDriverCar.ToString
+        frmDriverRaceInfo.txtDriverCar.Text = AktDriverCar
     End Sub
     Private Sub cmdRPM_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdRPM.Click
         Try

@@ -2,7 +2,6 @@ Imports Microsoft.DirectX '(Deine PC muss ein Add On von Microsoft installiert a
 Imports System.Threading
 Imports System.Net.Sockets
 Imports Microsoft.DirectX.Direct3D
-Imports Microsoft.DirectX.Direct3DX
 Imports System.Drawing.Imaging
 Imports System.Runtime.InteropServices
 ''' <summary>
@@ -43,7 +42,6 @@ Public Class frmTrack
     Sub StreckeEinlesen()
 
         Dim position As Integer
-        Dim block(15) As Byte
         Dim sizeRead As Integer
 
         ' The file is Karten\<RaceLocation>.pth under the startup folder. Before a track is known,
@@ -87,8 +85,6 @@ Public Class frmTrack
         TrackOutline(Box1, myPoints, txtPosX.Text, txtPosY.Text, txtZoom.Text, 1)
     End Sub
     Public Sub AutoEinzeichnen()
-        Dim bb As Graphics
-        Dim posX As String
         Dim posY As Single
         Dim Font As New Drawing.Font("Arial", 8)
         Dim Brush As New SolidBrush(Color.Black)

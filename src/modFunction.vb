@@ -120,7 +120,6 @@ Partial Module modFunction
     ''' </summary>
     Public Function Clean(ByVal Meldung As String) As String
         Dim strStr As String
-        Dim intLen As Byte
 
         strStr = Meldung
         ' Each Replace works on the result of the one before it. The order of these lines
@@ -148,7 +147,6 @@ Partial Module modFunction
         strStr = Replace(strStr, "^8", "")
         strStr = Replace(strStr, "^9", "")
 
-        intLen = InStr(1, strStr, Chr(0))
         Clean = strStr
     End Function
 

@@ -93,7 +93,7 @@ Module receive
 
         If FahrModus = "Race" Then
             For K = 0 To FahrerAnzahl - 1
-                If DriverList(0, K) = sSPX.PLID = True Then
+                If DriverList(0, K) = sSPX.PLID Then
                     DriverList(5, K) = sSPX.NumStops
                     Exit For
                 End If
@@ -134,14 +134,12 @@ Module receive
         Info(4) = sMCI.Info5 : Info(5) = sMCI.Info6
         Info(6) = sMCI.Info7 : Info(7) = sMCI.Info8
         Dim c, i As Integer
-        Dim AktID As Integer
         Dim strPos As String
         For c = 0 To sMCI.NumC - 1
             If TrackCounter = 10000 Then
                 TrackCounter = 0
             End If
 
-            AktID = sMCI.NumC
             TrackList(0, TrackCounter) = Info(c).UniqueId
             TrackList(1, TrackCounter) = Info(c).Lap * 1000 + Info(c).Node
             TrackList(2, TrackCounter) = Racetime
@@ -155,11 +153,9 @@ Module receive
                         If strPos = 0 Then strPos = 99
                         If strPos.Length = 1 Then
                             strPos = "0" & strPos
-                        Else
-                            strPos = strPos
                         End If
                         DriverList(3, i) = strPos
-                        DriverList(4, i) = CStr(CUInt(Info(c).Lap))
+                        DriverList(4, i) = CStr(Info(c).Lap)
                         DriverList(7, i) = Info(c).x
                         DriverList(8, i) = Info(c).Y
                         Exit For
@@ -302,7 +298,7 @@ Module receive
         Marshal.FreeHGlobal(hBuffer)
         AktDriverCar = og.Car
         AktDriverSpeed = CInt(og.Speed * 3.6)
-        Speed = Format(CDbl(og.Speed.ToString) * 3.6, "###000")
+        Speed = Format(og.Speed * 3.6, "###000")
         RPM = CInt(Format(og.RPM, "###0000"))
         fuel = Format(og.Fuel * 100, "##0.00") & " %"
         Select Case og.Gear
