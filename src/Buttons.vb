@@ -56,7 +56,7 @@ Module Buttons
 
         GapFrontText = 60
         GapFront = 61
-        GabBehindText = 62
+        GapBehindText = 62
         GapBehind = 63
 
     End Enum
@@ -305,7 +305,7 @@ Module Buttons
                 posY = 20
                 width = 10
                 height = 5
-            Case BType.GabBehindText
+            Case BType.GapBehindText
                 posX = 160
                 posY = 25
                 width = 30

@@ -31,7 +31,7 @@ Module Packet
     Public RemoteIpEndPoint As New IPEndPoint(IPAddress.Any, 0)
     Private SocketNO As Integer = 30000
     Public tcpClient As New TcpClient
-    Public receivingUdpClient As Object = New UdpClient(30000)
+    Public receivingUdpClient As Object = New UdpClient(SocketNO)
     Public DriverList(8, 50) As String
     Public TrackList(4, 9999) As String
     Public TrackCounter As Integer = 0

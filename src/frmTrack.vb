@@ -88,7 +88,7 @@ Public Class frmTrack
         Dim posY As Single
         Dim Font As New Drawing.Font("Arial", 8)
         Dim Brush As New SolidBrush(Color.Black)
-        Dim PointFondr As New PointF
+        Dim drawPoint As New PointF
 
         ' This draws straight onto the control and nothing is kept, so the next repaint clears it;
         ' the timer draws it again every tick.
@@ -122,8 +122,8 @@ Public Class frmTrack
                 Else
                     myGraphics.DrawPie(Pens.Blue, LA * -1, posY * -1, 10, 10, 0, 360)
                 End If
-                PointFondr = New PointF(LA * -1, posY * -1)
-                myGraphics.DrawString(Name, Font, Brush, PointFondr)
+                drawPoint = New PointF(LA * -1, posY * -1)
+                myGraphics.DrawString(Name, Font, Brush, drawPoint)
             Next i
         Catch
 

@@ -46,7 +46,7 @@ Namespace PacketReceive
     '  Type: ISP_CPR (22)
     <StructLayoutAttribute(LayoutKind.Sequential, CharSet:=CharSet.Ansi)> _
     Public Structure IS_CPR
-        Dim Sizes As Byte
+        Dim Size As Byte
         Dim Type As Byte
         Dim ReqI As Byte
         Dim Spare As Byte
