@@ -163,9 +163,9 @@ Public Class frmDX
 
     ' ################################################ End InitializationDX ####################################
 
-    ' ################################################ Begin DrawText ##########################################
+    ' ################################################ Begin Render ############################################
     '
-    '   PURPOSE:    This sub will render our text to the screen.
+    '   PURPOSE:    This sub will render a frame to the screen.
     '               It gets called once every frame.
 
     Private Sub Render()
@@ -261,7 +261,7 @@ Public Class frmDX
 
     End Sub
 
-    ' ################################################ End DrawText ###########################################
+    ' ################################################ End Render #############################################
 
     ' Each draw function draws its part of the frame and returns False when that fails.
 
@@ -445,7 +445,7 @@ Public Class frmDX
         fs = If(System.IO.File.Exists(path), System.IO.File.ReadAllBytes(path), New Byte(15) {})
         ' The path file is a 16-byte header followed by 40-byte node records, so a 4016-byte file
         ' gives (4016 - 16) / 40 = 100 nodes.
-        Anzahl = (CInt((fs.Length - 16) / 40))
+        Anzahl = CInt((fs.Length - 16) / 40)
         ReDim TrackNodes(Anzahl - 1)
         ReDim myPoints(Anzahl - 1)
 
